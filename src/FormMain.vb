@@ -296,7 +296,10 @@ Public Class FormMain
         '********************************
         '新規作成時の初期値をグローバルに保管
         '********************************
+        gLinkFormEntry.EntryFlag = "UPDATE"
         gLinkFormEntry.LogId = CInt(Me.ListViewMain.Items.Item(Me.ListViewMain.SelectedIndices.Item(0)).Tag)
+        gLinkFormEntry.CopyLogId = 0                                 '初期化
+        gLinkFormEntry.LogNo = CInt(Me.ListViewMain.Items.Item(Me.ListViewMain.SelectedIndices.Item(0)).Text)
 
         '分析入力 編集
         objFormEntry.ShowDialog()

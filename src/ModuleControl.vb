@@ -525,11 +525,11 @@ Module ModuleControl
         MapDescription = New TypeM_CommonMapDescription
 
         '出力先のパスとファイル名を取得する
-        outDir = OutputPath.Substring(0, OutputPath.LastIndexOf("\") + 1)
+        outDir = OutputPath.Substring(0, OutputPath.LastIndexOfAny("\/".ToCharArray) + 1)
 
-        ' outDir keeps the trailing backslash, and the other names are appended to it. A path with
-        ' no backslash gives an empty outDir and the current folder.
-        DiveLogBookHtmlFileName = OutputPath.Substring(OutputPath.LastIndexOf("\") + 1)
+        ' outDir keeps the trailing separator, "\" or "/", and the other names are appended to it.
+        ' A path with no separator gives an empty outDir and the current folder.
+        DiveLogBookHtmlFileName = OutputPath.Substring(OutputPath.LastIndexOfAny("\/".ToCharArray) + 1)
         ' Names are derived from the chosen HTML file. For example, C:\out\log.html gives outDir
         ' "C:\out\", log.css and log_map.html. The file name must contain a dot: with none,
         ' LastIndexOf returns -1 and the map-name Substring gets length -1 and throws.
@@ -843,7 +843,7 @@ Module ModuleControl
                                     Image = System.Drawing.Image.FromFile(CStr(DivePhotoList.DivePhotoList.Item(j)))
                                     'フルパスから出力用のパスファイル名に変換する
                                     PhotoFileName = CStr(DivePhotoList.DivePhotoList.Item(j))
-                                    PhotoFileName = PhotoFileName.Substring(PhotoFileName.LastIndexOf("\") + 1)
+                                    PhotoFileName = PhotoFileName.Substring(PhotoFileName.LastIndexOfAny("\/".ToCharArray) + 1)
                                     PhotoFileName = PhotoFileName.Substring(0, PhotoFileName.LastIndexOf(".") + 1) & "jpg"
                                     'データファイル名
                                     PhotoFileName.Substring(PhotoFileName.LastIndexOf("\") + 1)
@@ -986,19 +986,20 @@ Module ModuleControl
                             Image = System.Drawing.Image.FromFile(CStr(DivePhotoList.DivePhotoList.Item(j)))
                             'フルパスから出力用のパスファイル名に変換する
                             PhotoFileName = CStr(DivePhotoList.DivePhotoList.Item(j))
-                            PhotoFileName = PhotoFileName.Substring(PhotoFileName.LastIndexOf("\") + 1)
+                            PhotoFileName = PhotoFileName.Substring(PhotoFileName.LastIndexOfAny("\/".ToCharArray) + 1)
                             PhotoFileName = PhotoFileName.Substring(0, PhotoFileName.LastIndexOf(".") + 1) & "jpg"
                             'データファイル名
                             PhotoFileName.Substring(PhotoFileName.LastIndexOf("\") + 1)
 
                             ' These file names must match the links built in the first loop: the
                             ' copy goes to image\<LogId>_<name>.jpg and the thumbnail to
-                            ' image\min<LogId>_<name>.jpg. The LogId prefix keeps same-named
+                            ' image\min<LogId>_<name>.jpg, joined by Path.Combine because Image.Save
+                            ' takes the path as it is on every system. The LogId prefix keeps same-named
                             ' photos from different dives apart.
                             Common = ModelCommonFileCopy(CStr(DivePhotoList.DivePhotoList.Item(j)), outDir & "image\" & LogId.Item(i) & "_" & PhotoFileName)
                             ' The thumbnail is 105 x 65, the same as the width and height on the
                             ' <img> tags in the page.
-                            Common = ModelCommonCreateImageFile(outDir & "image\min" & LogId.Item(i) & "_" & PhotoFileName, gimgFncCreateThumbnail(Image, 105, 65))
+                            Common = ModelCommonCreateImageFile(Path.Combine(outDir & "image", "min" & LogId.Item(i) & "_" & PhotoFileName), gimgFncCreateThumbnail(Image, 105, 65))
                         Catch ex As Exception
                             MsgBox(DivePhotoList.DivePhotoList.Item(j) & "は読込みできませんでした。", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly)
                         End Try
