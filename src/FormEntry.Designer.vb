@@ -179,7 +179,7 @@ Partial Class FormEntry
         Me.Label42.Font = New System.Drawing.Font("MS UI Gothic", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.Label42.Location = New System.Drawing.Point(388, 17)
         Me.Label42.Name = "Label42"
-        Me.Label42.Size = New System.Drawing.Size(30, 11)
+        Me.Label42.Size = New System.Drawing.Size(30, 12)
         Me.Label42.TabIndex = 12
         Me.Label42.Text = "Long:"
         '
@@ -188,7 +188,7 @@ Partial Class FormEntry
         Me.Label41.Font = New System.Drawing.Font("MS UI Gothic", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.Label41.Location = New System.Drawing.Point(396, 6)
         Me.Label41.Name = "Label41"
-        Me.Label41.Size = New System.Drawing.Size(22, 11)
+        Me.Label41.Size = New System.Drawing.Size(22, 12)
         Me.Label41.TabIndex = 12
         Me.Label41.Text = "Lat:"
         '
@@ -197,7 +197,7 @@ Partial Class FormEntry
         Me.LabelLong.Font = New System.Drawing.Font("MS UI Gothic", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.LabelLong.Location = New System.Drawing.Point(417, 17)
         Me.LabelLong.Name = "LabelLong"
-        Me.LabelLong.Size = New System.Drawing.Size(69, 11)
+        Me.LabelLong.Size = New System.Drawing.Size(69, 12)
         Me.LabelLong.TabIndex = 12
         '
         'LabelLat
@@ -205,7 +205,7 @@ Partial Class FormEntry
         Me.LabelLat.Font = New System.Drawing.Font("MS UI Gothic", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.LabelLat.Location = New System.Drawing.Point(417, 6)
         Me.LabelLat.Name = "LabelLat"
-        Me.LabelLat.Size = New System.Drawing.Size(69, 11)
+        Me.LabelLat.Size = New System.Drawing.Size(69, 12)
         Me.LabelLat.TabIndex = 12
         '
         'Label30

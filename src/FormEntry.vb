@@ -836,8 +836,7 @@ Public Class FormEntry
             '後始末
             img.Dispose()
             ' Disposing the loaded image releases the file, which Image.FromFile holds open while
-            ' the image exists.
-            thumbImage.Dispose()
+            ' the image exists. The thumbnail stays: Mono's image list reads it only when it draws.
 
         Catch ex As Exception
             MsgBox(FileName & "は読込みできませんでした。", MsgBoxStyle.Exclamation)
