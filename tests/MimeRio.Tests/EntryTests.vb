@@ -64,6 +64,31 @@ Public Class EntryTests
     End Sub
 
     <Fact>
+    Public Sub EntryFormShowsTheStoredSelectionsAndSavesThemBack()
+        Dim dive As TypeC_FormEntryOk_in = NewDive("Osezaki", #5/1/2026#, "09:00", "09:40")
+        dive.Weather = 2
+        dive.Suit = 2
+        dive.SelectEquipmentKey.Add("2")
+        Dim id As Integer = Save(dive)
+        gLinkFormEntry.EntryFlag = "UPDATE"
+        gLinkFormEntry.LogId = id
+        gLinkFormEntry.CopyLogId = 0
+
+        Using form As New FormEntry
+            form.Show()
+            Assert.Equal({"曇り", "ドライ", "ビーチ"}, {form.ComboBoxWeather.Text, form.ComboBoxSuit.Text, form.ComboBoxEntry.Text})
+            Assert.Equal({1}, form.CheckedListBoxEquioment.CheckedIndices.Cast(Of Integer)().ToArray())
+            form.ComboBoxLocation.Text = "Ito"
+            form.ButtonOk.PerformClick()
+        End Using
+
+        Assert.True(gLinkFormEntry.Status)
+        Dim stored As TypeC_FormEntryLoad = ControlFormEntryLoad("UPDATE", id, 0)
+        Assert.Equal({"Ito", "2", "2"}, {stored.Location, CStr(stored.Weather), CStr(stored.Suit)})
+        Assert.Equal({"2"}, Texts(stored.EquiomentSelectList))
+    End Sub
+
+    <Fact>
     Public Sub EndBeforeStartStoresNoDiveTime()
         Dim id As Integer = Save(NewDive("Night", #5/1/2026#, "23:50", "00:20"))
         Assert.Equal(0, ControlFormMainListViewMainClick(id).DiveTime)
