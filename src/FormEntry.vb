@@ -96,7 +96,6 @@ Public Class FormEntry
         ' 天気のメンテナンス画面を起動
         gLinkFormMaster.Status = False
         gLinkFormMaster.Key = "WEATHER"
-        ' Only the weather master is given the current LogId.
         gLinkFormMaster.LogId = gLinkFormEntry.LogId
         FormMaster.ShowDialog()
 
@@ -153,6 +152,7 @@ Public Class FormEntry
         ' エアーのメンテナンス画面を起動
         gLinkFormMaster.Status = False
         gLinkFormMaster.Key = "AIRTYPE"
+        gLinkFormMaster.LogId = gLinkFormEntry.LogId
         FormMaster.ShowDialog()
 
         ' メンテナンス後の項目一覧を取得
@@ -198,6 +198,7 @@ Public Class FormEntry
         ' スーツのメンテナンス画面を起動
         gLinkFormMaster.Status = False
         gLinkFormMaster.Key = "SUIT"
+        gLinkFormMaster.LogId = gLinkFormEntry.LogId
         FormMaster.ShowDialog()
 
         ' メンテナンス後の項目一覧を取得
@@ -249,6 +250,7 @@ Public Class FormEntry
         ' 装備のメンテナンス画面を起動
         gLinkFormMaster.Status = False
         gLinkFormMaster.Key = "EQUIPMENT"
+        gLinkFormMaster.LogId = gLinkFormEntry.LogId
         FormMaster.ShowDialog()
 
         ' メンテナンス後の項目一覧を取得
@@ -763,8 +765,8 @@ Public Class FormEntry
     End Sub
 
     ''' <summary>
-    ''' Process.Start opens the full path with the program associated with the file type. A missing
-    ''' file or a missing association throws.
+    ''' gobjFncProcessStart opens the full path with the program associated with the file type
+    ''' (xdg-open on Unix). On Windows a missing file or a missing association throws.
     ''' </summary>
     Private Sub ListViewImage_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListViewImage.DoubleClick
 
@@ -781,7 +783,7 @@ Public Class FormEntry
         End If
 
         'ビューアで表示する
-        pc = System.Diagnostics.Process.Start(ListViewImage.SelectedItems.Item(0).Text)
+        pc = gobjFncProcessStart(ListViewImage.SelectedItems.Item(0).Text)
 
     End Sub
 

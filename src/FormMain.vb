@@ -488,6 +488,7 @@ Public Class FormMain
             System.IO.File.Copy(CStr(gstrFncDataBasePath()), Me.SaveFileDialogBackup.FileName, True)
         Catch ex As System.Exception
             MsgBox("バックアップの書込みに失敗しました", MsgBoxStyle.Critical)
+            ModuleControl.ControlSystemReStart()
             Exit Sub
         End Try
 
@@ -861,7 +862,7 @@ Public Class FormMain
     '*******************************************************************************
     Private Sub ToolStripMenuItemOnlineHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemOnlineHelp.Click
         Dim objProc As New Process
-        objProc = Process.Start("http://www.divelog-help.example/divelog/basic.htm")
+        objProc = gobjFncProcessStart("http://www.divelog-help.example/divelog/basic.htm")
 
     End Sub
 End Class

@@ -269,4 +269,16 @@ Module ModuleCommon
         Return 0
     End Function
 
+    '------------------------------------------------------------------------------------------------
+    '   機能：URL・ファイルを既定のプログラムで開く(Unix では xdg-open に渡す)
+    '------------------------------------------------------------------------------------------------
+    Public Function gobjFncProcessStart(ByVal Target As String) As Process
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Dim objStartInfo As New ProcessStartInfo("xdg-open", """" & Target & """")
+            objStartInfo.UseShellExecute = False
+            Return Process.Start(objStartInfo)
+        End If
+        Return Process.Start(Target)
+    End Function
+
 End Module

@@ -326,6 +326,7 @@ Module ModuleControl
         outHtml = outHtml.Replace("%{LOADLONG}", "144.622993")
         '初期表示サイズ
         outHtml = outHtml.Replace("%{SIZE}", "3")
+        outHtml = outHtml.Replace("%{TITLE}", "ダイビングマップ")
 
         'ログデータオブジェクト(ピン)
         outJsHtml = ""
@@ -2140,8 +2141,8 @@ Module ModuleControl
 
         '追加・更新分を行う
         For i = 0 To argData.MasterID.Count - 1
-            ' MasterID, MasterValue and MasterFlag are parallel lists indexed by i. Flags other
-            ' than INSERT and UPDATE leave the row unchanged, including its sortno.
+            ' MasterID, MasterValue and MasterFlag are parallel lists indexed by i. An unflagged
+            ' row is written back like UPDATE, so every row's sortno is its position in the list.
             Select Case argData.MasterFlag.Item(i)
                 Case "INSERT"
                     'マスターテーブルよりMaxIdを取得する
@@ -2168,7 +2169,7 @@ Module ModuleControl
                     InsertData.sortno = i
                     StatusCode = ModelInsertGeneral(InsertData)
 
-                Case "UPDATE"
+                Case "UPDATE", ""
                     'マスターテーブルよりItem2,Item3を取得する
                     SelectData = ModelSelectGeneral(argData.Master, CInt(argData.MasterID.Item(i)))
                     If SelectData.status = msysNOERROR Then

@@ -54,6 +54,7 @@ Public Class ExportTests
         Assert.Equal(msysNOERROR, shown.status)
         Dim pins As MatchCollection = Regex.Matches(File.ReadAllText(shown.MapFilePath), "<li data-lat=""([^""]*)"" data-long=""([^""]*)""><b>([^<]*)</b><br>([^<]*)")
         Assert.Single(pins)
+        Assert.Contains("<title>ダイビングマップ</title>", File.ReadAllText(shown.MapFilePath))
         Assert.Equal({"13.4", "144.6", "Guam", "2026/5/1 10:00-10:40 / 0:40"}, {pins(0).Groups(1).Value, pins(0).Groups(2).Value, pins(0).Groups(3).Value, pins(0).Groups(4).Value})
         Assert.Equal(msysNODATA, ControlFormMainDiveMap(unplaced).status)
         Dim one As TypeC_FormMainDiveMap = ControlFormMainDiveMap(placed)

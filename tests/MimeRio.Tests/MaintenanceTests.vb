@@ -36,6 +36,14 @@ Public Class MaintenanceTests
         Dim stored As TypeC_FormMasterLoad = ControlFormMasterLoad("WEATHER")
         Assert.Equal({"曇り", "快晴", "雪"}, Texts(stored.item1))
         Assert.Equal({"2", "1", "4"}, Texts(stored.id))
+
+        ' Deletes above an unflagged row move it up: the stored order is still the one shown.
+        master.MasterValue = New ArrayList From {"雪", "霧", "靄"}
+        master.MasterID = New ArrayList From {4, 0, 0}
+        master.MasterFlag = New ArrayList From {"", "INSERT", "INSERT"}
+        master.MasterDeleteID = New ArrayList From {2, 1}
+        Assert.True(ControlFormMasterOk(master))
+        Assert.Equal({"雪", "霧", "靄"}, Texts(ControlFormMasterLoad("WEATHER").item1))
         Assert.Equal(msysNODATA, ControlFormMasterLoad("NOSUCHKEY").status)
     End Sub
 
