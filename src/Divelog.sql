@@ -73,7 +73,7 @@ INSERT INTO MSTGENERAL (MASTERKEY, ID, ITEM1, SORTNO) VALUES ('HtmlH1Color', 0, 
 INSERT INTO MSTGENERAL (MASTERKEY, ID, ITEM1, SORTNO) VALUES ('HtmlTHBKColor', 0, '#C6DBEA', 0);
 
 -- Masters: the entry form selects the first of each list, so none may be empty. EQUIPMENT starts
--- with rows too: the master window's first INSERT under a key with no rows fails (ModelSelectGeneralMaxId).
+-- with rows too.
 INSERT INTO MSTGENERAL (MASTERKEY, ID, ITEM1, SORTNO) VALUES ('ENTRY', 1, 'ビーチ', 0);
 INSERT INTO MSTGENERAL (MASTERKEY, ID, ITEM1, SORTNO) VALUES ('ENTRY', 2, 'ボート', 1);
 INSERT INTO MSTGENERAL (MASTERKEY, ID, ITEM1, SORTNO) VALUES ('WEATHER', 1, '晴れ', 0);

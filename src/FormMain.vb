@@ -296,6 +296,7 @@ Public Class FormMain
         '********************************
         '新規作成時の初期値をグローバルに保管
         '********************************
+        gLinkFormEntry.Status = False
         gLinkFormEntry.EntryFlag = "UPDATE"
         gLinkFormEntry.LogId = CInt(Me.ListViewMain.Items.Item(Me.ListViewMain.SelectedIndices.Item(0)).Tag)
         gLinkFormEntry.CopyLogId = 0                                 '初期化
@@ -550,6 +551,7 @@ Public Class FormMain
         '********************************
         '新規作成時の初期値をグローバルに保管
         '********************************
+        gLinkFormEntry.Status = False
         gLinkFormEntry.EntryFlag = "COPY"
         gLinkFormEntry.LogId = 0                                                        '初期化
         ' CopyLogId names the source entry, and LogId 0 marks the result as new.

@@ -119,30 +119,45 @@ Module ModuleModelInsert
             sqlString &= "MAPURL "
             sqlString &= ") values ("
             sqlString &= ArgData.Id & ","
-            ' Dates and times go between # signs, the Access SQL date literal form. The DateTime
-            ' is turned into text by plain concatenation.
-            sqlString &= "#" & ArgData.DiveDate & "#,"
+            ' Dates, times and decimals go in as ? parameters, bound by position, so that no
+            ' culture writes them as text (a day-first date or a decimal comma).
+            sqlString &= "?,"
+            command.Parameters.AddWithValue("?", ArgData.DiveDate)
             ' Text fields pass through gstrFncReplaceString before being wrapped in single quotes.
             sqlString &= "'" & gstrFncReplaceString(ArgData.Location) & "',"
             sqlString &= ArgData.Entry & ","
-            sqlString &= ArgData.Map1 & ","
-            sqlString &= ArgData.Map2 & ","
-            sqlString &= "#" & ArgData.StartTime & "#,"
-            sqlString &= "#" & ArgData.EndTime & "#,"
+            sqlString &= "?,"
+            command.Parameters.AddWithValue("?", ArgData.Map1)
+            sqlString &= "?,"
+            command.Parameters.AddWithValue("?", ArgData.Map2)
+            sqlString &= "?,"
+            command.Parameters.AddWithValue("?", ArgData.StartTime)
+            sqlString &= "?,"
+            command.Parameters.AddWithValue("?", ArgData.EndTime)
             sqlString &= ArgData.DiveTime & ","
-            sqlString &= ArgData.StartPressue & ","
-            sqlString &= ArgData.EndPressue & ","
-            sqlString &= ArgData.AveDepth & ","
-            sqlString &= ArgData.MaxDepth & ","
+            sqlString &= "?,"
+            command.Parameters.AddWithValue("?", ArgData.StartPressue)
+            sqlString &= "?,"
+            command.Parameters.AddWithValue("?", ArgData.EndPressue)
+            sqlString &= "?,"
+            command.Parameters.AddWithValue("?", ArgData.AveDepth)
+            sqlString &= "?,"
+            command.Parameters.AddWithValue("?", ArgData.MaxDepth)
             ' Boolean fields concatenate as the words True or False.
             sqlString &= ArgData.SafetyFlag & ","
-            sqlString &= ArgData.SafetyDepth & ","
-            sqlString &= ArgData.SafetyTime & ","
+            sqlString &= "?,"
+            command.Parameters.AddWithValue("?", ArgData.SafetyDepth)
+            sqlString &= "?,"
+            command.Parameters.AddWithValue("?", ArgData.SafetyTime)
             sqlString &= ArgData.Weather & ","
-            sqlString &= ArgData.Temperature & ","
-            sqlString &= ArgData.MinWaterTemp & ","
-            sqlString &= ArgData.MaxWaterTemp & ","
-            sqlString &= ArgData.Transparency & ","
+            sqlString &= "?,"
+            command.Parameters.AddWithValue("?", ArgData.Temperature)
+            sqlString &= "?,"
+            command.Parameters.AddWithValue("?", ArgData.MinWaterTemp)
+            sqlString &= "?,"
+            command.Parameters.AddWithValue("?", ArgData.MaxWaterTemp)
+            sqlString &= "?,"
+            command.Parameters.AddWithValue("?", ArgData.Transparency)
             sqlString &= ArgData.Wave & ","
             sqlString &= ArgData.Flow & ","
             sqlString &= ArgData.Surf & ","
@@ -150,10 +165,12 @@ Module ModuleModelInsert
             sqlString &= ArgData.OthersFlag & ","
             sqlString &= "'" & gstrFncReplaceString(ArgData.Others) & "',"
             sqlString &= ArgData.TankType & ","
-            sqlString &= ArgData.TankCapacity & ","
+            sqlString &= "?,"
+            command.Parameters.AddWithValue("?", ArgData.TankCapacity)
             sqlString &= ArgData.AirType & ","
             sqlString &= ArgData.Suit & ","
-            sqlString &= ArgData.Weight & ","
+            sqlString &= "?,"
+            command.Parameters.AddWithValue("?", ArgData.Weight)
             sqlString &= "'" & gstrFncReplaceString(ArgData.Buddy) & "',"
             sqlString &= "'" & gstrFncReplaceString(ArgData.Service) & "',"
             sqlString &= "'" & gstrFncReplaceString(ArgData.Guide) & "',"
@@ -230,6 +247,7 @@ Module ModuleModelInsert
         command.CommandText = sqlString
         command.ExecuteNonQuery()
         command.Dispose()
+        Return True
 
     End Function
 

@@ -206,7 +206,7 @@ Module ModuleControl
 
         'LogBookMapHtmlファイルを読み込む
         LogBookMapShapeHtml = ModelCommonStreamReader("divemap_obj.html", Encoding.UTF8)
-        Select Case DiveMapHtml.status
+        Select Case LogBookMapShapeHtml.status
 
             Case msysNOERROR
 
@@ -308,7 +308,7 @@ Module ModuleControl
 
         'LogBookMapHtmlファイルを読み込む
         LogBookMapShapeHtml = ModelCommonStreamReader("divemap_obj.html", Encoding.UTF8)
-        Select Case DiveMapHtml.status
+        Select Case LogBookMapShapeHtml.status
 
             Case msysNOERROR
 
@@ -1822,7 +1822,7 @@ Module ModuleControl
             ' The date part always comes from DiveDate; StartTime and EndTime only supply the
             ' clock part. This makes a dive logged for a past day keep that day, not the day the
             ' times were entered.
-            InsertDivelog.EndTime = CDate(Format(argData.DiveDate, "yyyy/MM/dd") & " " & Format(argData.EndTime, "HH:mm:dd"))
+            InsertDivelog.EndTime = CDate(Format(argData.DiveDate, "yyyy/MM/dd") & " " & Format(argData.EndTime, "HH:mm:ss"))
             InsertDivelog.Entry = argData.Entry
             InsertDivelog.Flow = argData.Flow
             InsertDivelog.Guide = argData.Guide
@@ -1840,7 +1840,7 @@ Module ModuleControl
             InsertDivelog.SafetyTime = argData.SafetyTime
             InsertDivelog.Service = argData.Service
             InsertDivelog.StartPressue = argData.StartPressue
-            InsertDivelog.StartTime = CDate(Format(argData.DiveDate, "yyyy/MM/dd") & " " & Format(argData.StartTime, "HH:mm:dd"))
+            InsertDivelog.StartTime = CDate(Format(argData.DiveDate, "yyyy/MM/dd") & " " & Format(argData.StartTime, "HH:mm:ss"))
             InsertDivelog.Suit = argData.Suit
             InsertDivelog.Surf = argData.Surf
             InsertDivelog.Swell = argData.Swell
@@ -1918,7 +1918,7 @@ Module ModuleControl
                 UpdateDivelog.DiveTime = CInt(DateDiff(DateInterval.Minute, argData.StartTime, argData.EndTime))
             End If
             UpdateDivelog.EndPressue = argData.EndPressue
-            UpdateDivelog.EndTime = CDate(Format(argData.DiveDate, "yyyy/MM/dd") & " " & Format(argData.EndTime, "HH:mm:dd"))
+            UpdateDivelog.EndTime = CDate(Format(argData.DiveDate, "yyyy/MM/dd") & " " & Format(argData.EndTime, "HH:mm:ss"))
             UpdateDivelog.Entry = argData.Entry
             UpdateDivelog.Flow = argData.Flow
             UpdateDivelog.Guide = argData.Guide
@@ -1936,7 +1936,7 @@ Module ModuleControl
             UpdateDivelog.SafetyTime = argData.SafetyTime
             UpdateDivelog.Service = argData.Service
             UpdateDivelog.StartPressue = argData.StartPressue
-            UpdateDivelog.StartTime = CDate(Format(argData.DiveDate, "yyyy/MM/dd") & " " & Format(argData.StartTime, "HH:mm:dd"))
+            UpdateDivelog.StartTime = CDate(Format(argData.DiveDate, "yyyy/MM/dd") & " " & Format(argData.StartTime, "HH:mm:ss"))
             UpdateDivelog.Suit = argData.Suit
             UpdateDivelog.Surf = argData.Surf
             UpdateDivelog.Swell = argData.Swell
@@ -1950,6 +1950,13 @@ Module ModuleControl
 
             '更新を行う
             Tmp = ModelUpdateDivelog(UpdateDivelog)
+            If Tmp Then
+            Else
+                'Transaction処理を破棄
+                gadoTransaction.Rollback()
+                gadoTransaction.Dispose()
+                Exit Function
+            End If
 
 
             'Divelogに紐づいているEquipmentを削除する
@@ -2273,6 +2280,7 @@ Module ModuleControl
         Catch ex As Exception
             MsgBox("Telroro DiveLogのバックアップファイルではありません。", MsgBoxStyle.Exclamation)
             gadoTransaction.Rollback()
+            Old_connect.Dispose()
             Return False
         End Try
 
@@ -2287,11 +2295,13 @@ Module ModuleControl
                 Else
                     MsgBox("復元できませんでした。", MsgBoxStyle.Exclamation)
                     gadoTransaction.Rollback()
+                    Old_connect.Dispose()
                     Return False
                 End If
 
             Case Else
                 gadoTransaction.Rollback()
+                Old_connect.Dispose()
                 Return False
         End Select
 

@@ -441,27 +441,43 @@ Module ModuleModelCommon
                 ' IDs are copied unchanged rather than generated, so rows in all four tables keep
                 ' the keys they had in the old database.
                 strSQL = strSQL & adrReader.Item("ID") & ","
-                ' Date and time values are wrapped in # as Jet date literals.
-                strSQL = strSQL & "#" & adrReader.Item("DIVEDATE") & "#,"
+                ' Dates, times and decimals go in as ? parameters, so that no culture writes them
+                ' as text (a day-first date or a decimal comma).
+                strSQL = strSQL & "?,"
+                adcmCommand.Parameters.AddWithValue("?", adrReader.Item("DIVEDATE"))
                 strSQL = strSQL & "'" & gstrFncReplaceString(CType(adrReader("LOCATION"), String)) & "',"
                 strSQL = strSQL & adrReader.Item("ENTRY") & ","
-                strSQL = strSQL & adrReader.Item("MAP1") & ","
-                strSQL = strSQL & adrReader.Item("MAP2") & ","
-                strSQL = strSQL & "#" & adrReader.Item("STTTIME") & "#,"
-                strSQL = strSQL & "#" & adrReader.Item("ENTIME") & "#,"
+                strSQL = strSQL & "?,"
+                adcmCommand.Parameters.AddWithValue("?", adrReader.Item("MAP1"))
+                strSQL = strSQL & "?,"
+                adcmCommand.Parameters.AddWithValue("?", adrReader.Item("MAP2"))
+                strSQL = strSQL & "?,"
+                adcmCommand.Parameters.AddWithValue("?", adrReader.Item("STTTIME"))
+                strSQL = strSQL & "?,"
+                adcmCommand.Parameters.AddWithValue("?", adrReader.Item("ENTIME"))
                 strSQL = strSQL & adrReader.Item("DIVETIME") & ","
-                strSQL = strSQL & adrReader.Item("STPRESSUE") & ","
-                strSQL = strSQL & adrReader.Item("ENPRESSURE") & ","
-                strSQL = strSQL & adrReader.Item("AVEDEPTH") & ","
-                strSQL = strSQL & adrReader.Item("MAXDEPTH") & ","
+                strSQL = strSQL & "?,"
+                adcmCommand.Parameters.AddWithValue("?", adrReader.Item("STPRESSUE"))
+                strSQL = strSQL & "?,"
+                adcmCommand.Parameters.AddWithValue("?", adrReader.Item("ENPRESSURE"))
+                strSQL = strSQL & "?,"
+                adcmCommand.Parameters.AddWithValue("?", adrReader.Item("AVEDEPTH"))
+                strSQL = strSQL & "?,"
+                adcmCommand.Parameters.AddWithValue("?", adrReader.Item("MAXDEPTH"))
                 strSQL = strSQL & adrReader.Item("SAFETYFLAG") & ","
-                strSQL = strSQL & adrReader.Item("SAFETYDEPTH") & ","
-                strSQL = strSQL & adrReader.Item("SAFETYTIME") & ","
+                strSQL = strSQL & "?,"
+                adcmCommand.Parameters.AddWithValue("?", adrReader.Item("SAFETYDEPTH"))
+                strSQL = strSQL & "?,"
+                adcmCommand.Parameters.AddWithValue("?", adrReader.Item("SAFETYTIME"))
                 strSQL = strSQL & adrReader.Item("WEATHER") & ","
-                strSQL = strSQL & adrReader.Item("TEMPERATURE") & ","
-                strSQL = strSQL & adrReader.Item("MINWATERTEMP") & ","
-                strSQL = strSQL & adrReader.Item("MAXWATERTEMP") & ","
-                strSQL = strSQL & adrReader.Item("TRANSPARENCY") & ","
+                strSQL = strSQL & "?,"
+                adcmCommand.Parameters.AddWithValue("?", adrReader.Item("TEMPERATURE"))
+                strSQL = strSQL & "?,"
+                adcmCommand.Parameters.AddWithValue("?", adrReader.Item("MINWATERTEMP"))
+                strSQL = strSQL & "?,"
+                adcmCommand.Parameters.AddWithValue("?", adrReader.Item("MAXWATERTEMP"))
+                strSQL = strSQL & "?,"
+                adcmCommand.Parameters.AddWithValue("?", adrReader.Item("TRANSPARENCY"))
                 strSQL = strSQL & adrReader.Item("WAVE") & ","
                 strSQL = strSQL & adrReader.Item("FLOW") & ","
                 strSQL = strSQL & adrReader.Item("SURF") & ","
@@ -469,10 +485,12 @@ Module ModuleModelCommon
                 strSQL = strSQL & adrReader.Item("OTHERSFLAG") & ","
                 strSQL = strSQL & "'" & gstrFncReplaceString(CType(adrReader("OTHERS"), String)) & "',"
                 strSQL = strSQL & adrReader.Item("TANKTYPE") & ","
-                strSQL = strSQL & adrReader.Item("TANKCAPACITY") & ","
+                strSQL = strSQL & "?,"
+                adcmCommand.Parameters.AddWithValue("?", adrReader.Item("TANKCAPACITY"))
                 strSQL = strSQL & adrReader.Item("AIRTYPE") & ","
                 strSQL = strSQL & adrReader.Item("SUIT") & ","
-                strSQL = strSQL & adrReader.Item("WEIGHT") & ","
+                strSQL = strSQL & "?,"
+                adcmCommand.Parameters.AddWithValue("?", adrReader.Item("WEIGHT"))
                 strSQL = strSQL & "'" & gstrFncReplaceString(CType(adrReader("BUDDY"), String)) & "',"
                 strSQL = strSQL & "'" & gstrFncReplaceString(CType(adrReader("SERVICE"), String)) & "',"
                 strSQL = strSQL & "'" & gstrFncReplaceString(CType(adrReader("GUIDE"), String)) & "',"
@@ -483,6 +501,7 @@ Module ModuleModelCommon
                 adcmCommand.Transaction = gadoTransaction
                 adcmCommand.CommandText = strSQL
                 adcmCommand.ExecuteNonQuery()
+                adcmCommand.Parameters.Clear()
             End While
             adrReader.Close()
             adcmCommand.Dispose()
@@ -533,6 +552,7 @@ Module ModuleModelCommon
             Return True
 
         Catch ex7 As Exception
+            If Not IsNothing(adrReader) Then adrReader.Close()
             Return False
         End Try
 

@@ -272,6 +272,7 @@ Friend Module ModuleModelSelect
 
         Catch oExcept As Exception
 
+            If Not IsNothing(adorcdSelect) Then adorcdSelect.Close()
             udtReturn.status = 9
             ModelSelectDivelog = udtReturn
 
@@ -618,9 +619,12 @@ Friend Module ModuleModelSelect
             adocmdSelect.Dispose()
 
             Do While adorcdSelect.Read
-                ' For a key with no rows, max(ID) is DBNull. That cannot be assigned to the
-                ' Integer id, so the call returns status 9.
-                udtReturn.id = adorcdSelect("MAXID")
+                ' For a key with no rows, max(ID) is DBNull, which is returned as id 0.
+                If IsDBNull(adorcdSelect("MAXID")) = True Then
+                    udtReturn.id = 0
+                Else
+                    udtReturn.id = adorcdSelect("MAXID")
+                End If
             Loop
 
             adorcdSelect.Close()

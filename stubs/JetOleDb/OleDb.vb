@@ -107,6 +107,10 @@ Namespace Global.System.Data.OleDb
             End If
             Values.Add(value)
         End Sub
+
+        Public Sub Clear()
+            Values.Clear()
+        End Sub
     End Class
 
     Public Class OleDbCommand
@@ -161,7 +165,7 @@ Namespace Global.System.Data.OleDb
 
         ''' <summary>
         ''' Jet SQL that SQLite does not take: "delete * from" and #date# literals outside quotes.
-        ''' VB writes the literals in the current culture; they become 'yyyy-MM-dd HH:mm:ss'.
+        ''' Jet reads a literal month first, whatever the culture; it becomes 'yyyy-MM-dd HH:mm:ss'.
         ''' </summary>
         Friend Shared Function TranslateJetSql(ByVal sql As String) As String
             Dim result As New StringBuilder
@@ -174,7 +178,7 @@ Namespace Global.System.Data.OleDb
                     booQuoted = Not booQuoted
                 ElseIf c = "#"c And Not booQuoted Then
                     Dim intEnd As Integer = sql.IndexOf("#"c, i + 1)
-                    Dim datValue As Date = Date.Parse(sql.Substring(i + 1, intEnd - i - 1), CultureInfo.CurrentCulture)
+                    Dim datValue As Date = Date.Parse(sql.Substring(i + 1, intEnd - i - 1), CultureInfo.InvariantCulture)
                     result.Append("'" & datValue.ToString("yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture) & "'")
                     i = intEnd + 1
                     Continue Do

@@ -85,22 +85,31 @@ Public Class MaintenanceTests
 
     <Fact>
     Public Sub RestoreBringsBackTheDivesOfABackup()
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim id As Integer
         Dim dive As TypeC_FormEntryOk_in = NewDive("Ken's reef", #5/1/2026#, "09:00", "09:40")
         dive.Comment = "Dive #3 'great'"
         dive.SafetyFlag = True
         dive.MaxDepth = 18.5D
         dive.DivePhotoPath.Add("/photos/a.jpg")
         dive.DivePhotoFlag = True
-        Dim id As Integer = Save(dive)
-        Dim backup As String = MakeBackup()
-        Save(NewDive("After the backup", #5/2/2026#, "09:00", "09:40"))
+        ' Saved and restored under a culture that writes 01.05.2026 and 18,5.
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            id = Save(dive)
+            Dim backup As String = MakeBackup()
+            Save(NewDive("After the backup", #5/2/2026#, "09:00", "09:40"))
 
-        Assert.True(ControlRestore(backup))
+            Assert.True(ControlRestore(backup))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
 
         Assert.Equal({"Ken's reef"}, Texts(ControlMainListRefresh().Location))
         Dim stored As TypeC_FormEntryLoad = ControlFormEntryLoad("UPDATE", id, 0)
         Assert.Equal({"Dive #3 'great'", "True", "18.5", "09:00"},
                      {stored.Comment, CStr(stored.SafetyFlag), gstrFncFormatNumeric(stored.MaxDepth), gstrFncFormatTime(stored.StartTime)})
+        Assert.Equal(#5/1/2026#, stored.DiveDate.Date)
         Assert.Equal({"/photos/a.jpg"}, Texts(stored.DivePhotoList))
     End Sub
 
