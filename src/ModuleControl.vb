@@ -842,6 +842,8 @@ Module ModuleControl
                                 Try
                                     '実際の元ファイルを読み込む
                                     Image = System.Drawing.Image.FromFile(CStr(DivePhotoList.DivePhotoList.Item(j)))
+                                    'メモリ開放
+                                    Image.Dispose()
                                     'フルパスから出力用のパスファイル名に変換する
                                     PhotoFileName = CStr(DivePhotoList.DivePhotoList.Item(j))
                                     PhotoFileName = PhotoFileName.Substring(PhotoFileName.LastIndexOfAny("\/".ToCharArray) + 1)
@@ -1000,7 +1002,11 @@ Module ModuleControl
                             Common = ModelCommonFileCopy(CStr(DivePhotoList.DivePhotoList.Item(j)), outDir & "image\" & LogId.Item(i) & "_" & PhotoFileName)
                             ' The thumbnail is 105 x 65, the same as the width and height on the
                             ' <img> tags in the page.
-                            Common = ModelCommonCreateImageFile(Path.Combine(outDir & "image", "min" & LogId.Item(i) & "_" & PhotoFileName), gimgFncCreateThumbnail(Image, 105, 65))
+                            Using Thumbnail As System.Drawing.Image = gimgFncCreateThumbnail(Image, 105, 65)
+                                Common = ModelCommonCreateImageFile(Path.Combine(outDir & "image", "min" & LogId.Item(i) & "_" & PhotoFileName), Thumbnail)
+                            End Using
+                            'メモリ開放
+                            Image.Dispose()
                         Catch ex As Exception
                             MsgBox(DivePhotoList.DivePhotoList.Item(j) & "は読込みできませんでした。", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly)
                         End Try
