@@ -327,12 +327,12 @@ Public Class FormEntry
         '--------------------------------------------------
         '潜水地項目を設定
         '--------------------------------------------------
-        Dim value1 As String
+        Dim strLocation As String
         ComboBoxLocation.Items.Clear()
         Dim objEnumerator As IEnumerator = typEntryLoad.LocationList.GetEnumerator()
         While (objEnumerator.MoveNext())
-            value1 = objEnumerator.Current
-            ComboBoxLocation.Items.Add(value1)
+            strLocation = objEnumerator.Current
+            ComboBoxLocation.Items.Add(strLocation)
         End While
         Dim lngCount As Integer
         ' Fills the three parallel lists by index from MapLatList.Count. MapLongList and
@@ -347,100 +347,100 @@ Public Class FormEntry
         '--------------------------------------------------
         'バディ項目を設定
         '--------------------------------------------------
-        Dim value2 As String
+        Dim strBuddy As String
         ComboBoxBuddy.Items.Clear()
         objEnumerator = typEntryLoad.BuddyList.GetEnumerator()
         While (objEnumerator.MoveNext())
-            value2 = objEnumerator.Current
-            ComboBoxBuddy.Items.Add(value2)
+            strBuddy = objEnumerator.Current
+            ComboBoxBuddy.Items.Add(strBuddy)
         End While
 
         '--------------------------------------------------
         'サービス項目を設定
         '--------------------------------------------------
-        Dim value3 As String
+        Dim strService As String
         ComboBoxService.Items.Clear()
         objEnumerator = typEntryLoad.ServiceList.GetEnumerator()
         While (objEnumerator.MoveNext())
-            value3 = objEnumerator.Current
-            ComboBoxService.Items.Add(value3)
+            strService = objEnumerator.Current
+            ComboBoxService.Items.Add(strService)
         End While
 
         '--------------------------------------------------
         'ガイド項目を設定
         '--------------------------------------------------
-        Dim value4 As String
+        Dim strGuide As String
         ComboBoxGuide.Items.Clear()
         objEnumerator = typEntryLoad.GuideList.GetEnumerator()
         While (objEnumerator.MoveNext())
-            value4 = objEnumerator.Current
-            ComboBoxGuide.Items.Add(value4)
+            strGuide = objEnumerator.Current
+            ComboBoxGuide.Items.Add(strGuide)
         End While
 
         '--------------------------------------------------
         'エントリ項目を設定
         '--------------------------------------------------
-        Dim key5 As String
+        Dim strEntryKey As String
         ComboBoxEntry.Items.Clear()
         objEnumerator = typEntryLoad.EntryList.Keys.GetEnumerator()
         While (objEnumerator.MoveNext())
-            key5 = objEnumerator.Current
-            ComboBoxEntry.Items.Add(typEntryLoad.EntryList.Item(key5))
+            strEntryKey = objEnumerator.Current
+            ComboBoxEntry.Items.Add(typEntryLoad.EntryList.Item(strEntryKey))
         End While
 
         '--------------------------------------------------
         'エアータイプ項目を設定
         '--------------------------------------------------
-        Dim key6 As String
+        Dim strAirTypeKey As String
         ComboBoxAirType.Items.Clear()
         objEnumerator = typEntryLoad.AirTypeList.Keys.GetEnumerator()
         While (objEnumerator.MoveNext())
-            key6 = objEnumerator.Current
-            ComboBoxAirType.Items.Add(typEntryLoad.AirTypeList.Item(key6))
+            strAirTypeKey = objEnumerator.Current
+            ComboBoxAirType.Items.Add(typEntryLoad.AirTypeList.Item(strAirTypeKey))
         End While
 
         '--------------------------------------------------
         'スーツ項目を設定
         '--------------------------------------------------
-        Dim key7 As String
+        Dim strSuitKey As String
         ComboBoxSuit.Items.Clear()
         objEnumerator = typEntryLoad.SuitList.Keys.GetEnumerator()
         While (objEnumerator.MoveNext())
-            key7 = objEnumerator.Current
-            ComboBoxSuit.Items.Add(typEntryLoad.SuitList.Item(key7))
+            strSuitKey = objEnumerator.Current
+            ComboBoxSuit.Items.Add(typEntryLoad.SuitList.Item(strSuitKey))
         End While
 
         '--------------------------------------------------
         '天気項目を設定
         '--------------------------------------------------
-        Dim key8 As String
+        Dim strWeatherKey As String
         ComboBoxWeather.Items.Clear()
         objEnumerator = typEntryLoad.WeatherList.Keys.GetEnumerator()
         While (objEnumerator.MoveNext())
-            key8 = objEnumerator.Current
-            ComboBoxWeather.Items.Add(typEntryLoad.WeatherList.Item(key8))
+            strWeatherKey = objEnumerator.Current
+            ComboBoxWeather.Items.Add(typEntryLoad.WeatherList.Item(strWeatherKey))
         End While
 
         '--------------------------------------------------
         '装備項目を設定
         '--------------------------------------------------
-        Dim key9 As String
+        Dim strEquipmentKey As String
         CheckedListBoxEquioment.Items.Clear()
         objEnumerator = typEntryLoad.EquiomentList.Keys.GetEnumerator()
         While (objEnumerator.MoveNext())
-            key9 = objEnumerator.Current
-            CheckedListBoxEquioment.Items.Add(typEntryLoad.EquiomentList.Item(key9))
+            strEquipmentKey = objEnumerator.Current
+            CheckedListBoxEquioment.Items.Add(typEntryLoad.EquiomentList.Item(strEquipmentKey))
         End While
 
         '--------------------------------------------------
         '容器項目を設定
         '--------------------------------------------------
-        Dim key10 As String
+        Dim strTankTypeKey As String
         ComboBoxTankType.Items.Clear()
         objEnumerator = typEntryLoad.TankTypeList.Keys.GetEnumerator()
         While (objEnumerator.MoveNext())
-            key10 = objEnumerator.Current
-            ComboBoxTankType.Items.Add(typEntryLoad.TankTypeList.Item(key10))
+            strTankTypeKey = objEnumerator.Current
+            ComboBoxTankType.Items.Add(typEntryLoad.TankTypeList.Item(strTankTypeKey))
         End While
         '--------------------------------------------------
         'ログデータ

@@ -26,17 +26,17 @@ Public Class FormMaster
 
         '-- 変数定義
         Dim mCount As Integer
-        Dim gTypeC_FormMasterLoad As TypeC_FormMasterLoad = Nothing
+        Dim mTypeC_FormMasterLoad As TypeC_FormMasterLoad = Nothing
 
         '-- 初期設定
         gLinkFormMaster.Status = False
 
         '-- データ取得
-        gTypeC_FormMasterLoad = ControlFormMasterLoad(gLinkFormMaster.Key)
+        mTypeC_FormMasterLoad = ControlFormMasterLoad(gLinkFormMaster.Key)
 
         ' On a non-zero status the lists stay empty, so OK refuses to save until an entry is
         ' added.
-        If gTypeC_FormMasterLoad.status = 0 Then
+        If mTypeC_FormMasterLoad.status = 0 Then
 
             '-- Text設定
             Select Case gLinkFormMaster.Key
@@ -61,12 +61,12 @@ Public Class FormMaster
             ListBoxMain.Items.Clear()
 
             '-- 登録
-            For mCount = 0 To gTypeC_FormMasterLoad.id.Count - 1
+            For mCount = 0 To mTypeC_FormMasterLoad.id.Count - 1
                 ' Loaded rows start with an empty flag, meaning unchanged since load.
-                MasterValue.Add(gTypeC_FormMasterLoad.item1(mCount))
-                MasterID.Add(gTypeC_FormMasterLoad.id(mCount))
+                MasterValue.Add(mTypeC_FormMasterLoad.item1(mCount))
+                MasterID.Add(mTypeC_FormMasterLoad.id(mCount))
                 MasterFlag.Add("")
-                ListBoxMain.Items.Add(gTypeC_FormMasterLoad.item1(mCount))
+                ListBoxMain.Items.Add(mTypeC_FormMasterLoad.item1(mCount))
             Next
 
         End If
@@ -195,7 +195,7 @@ Public Class FormMaster
     Private Sub LinkLabelDelete_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabelDelete.LinkClicked
 
         '-- 変数定義
-        Dim gTypeC_FormMasterDeleteCheck As TypeC_FormMasterDeleteCheck = Nothing
+        Dim mTypeC_FormMasterDeleteCheck As TypeC_FormMasterDeleteCheck = Nothing
 
         '-- コントロールチェック
         If ListBoxMain.SelectedIndex = -1 Then
@@ -203,15 +203,15 @@ Public Class FormMaster
         End If
 
         '-- 削除前チェック
-        gTypeC_FormMasterDeleteCheck = ControlFormMasterDeleteCheck(gLinkFormMaster.Key, MasterID(ListBoxMain.SelectedIndex), gLinkFormMaster.LogId)
+        mTypeC_FormMasterDeleteCheck = ControlFormMasterDeleteCheck(gLinkFormMaster.Key, MasterID(ListBoxMain.SelectedIndex), gLinkFormMaster.LogId)
         ' A non-zero status means the value is used and must stay; location names one place of
         ' use, and "..etc" is added when Count is more than 1.
-        If gTypeC_FormMasterDeleteCheck.status <> 0 Then
+        If mTypeC_FormMasterDeleteCheck.status <> 0 Then
 
-            If gTypeC_FormMasterDeleteCheck.Count = 1 Then
-                MsgBox(gTypeC_FormMasterDeleteCheck.location & " で使用されている値の為、削除できません", MsgBoxStyle.Exclamation)
+            If mTypeC_FormMasterDeleteCheck.Count = 1 Then
+                MsgBox(mTypeC_FormMasterDeleteCheck.location & " で使用されている値の為、削除できません", MsgBoxStyle.Exclamation)
             Else
-                MsgBox(gTypeC_FormMasterDeleteCheck.location & "..etc" & " で使用されている値の為、削除できません", MsgBoxStyle.Exclamation)
+                MsgBox(mTypeC_FormMasterDeleteCheck.location & "..etc" & " で使用されている値の為、削除できません", MsgBoxStyle.Exclamation)
             End If
             Exit Sub
 

@@ -52,20 +52,20 @@ Public Class FormOption
     End Sub
 
     Private Sub ButtonOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOk.Click
-        Dim lTypeCCSt As New TypeC_CommonStatus
-        Dim lTypeFOOin As New TypeC_FormOptionOk_in
-        lTypeFOOin.UnitPressure = TextBoxUnitPressure.Text
-        lTypeFOOin.UnitTemperature = TextBoxUnitTemperature.Text
-        lTypeFOOin.UnitWeight = TextBoxUnitWeight.Text
+        Dim lTypeCommonStatus As New TypeC_CommonStatus
+        Dim lTypeFormOptionOkIn As New TypeC_FormOptionOk_in
+        lTypeFormOptionOkIn.UnitPressure = TextBoxUnitPressure.Text
+        lTypeFormOptionOkIn.UnitTemperature = TextBoxUnitTemperature.Text
+        lTypeFormOptionOkIn.UnitWeight = TextBoxUnitWeight.Text
         ' DropDownList style, so this is one of the listed installed family names.
-        lTypeFOOin.HtmlFont = ComboBoxHtmlFont.Text
-        lTypeFOOin.HtmlH1Color = TextBoxHtmlH1Color.Text
-        lTypeFOOin.HtmlTHBKColor = TextBoxHtmlTHBKColor.Text
+        lTypeFormOptionOkIn.HtmlFont = ComboBoxHtmlFont.Text
+        lTypeFormOptionOkIn.HtmlH1Color = TextBoxHtmlH1Color.Text
+        lTypeFormOptionOkIn.HtmlTHBKColor = TextBoxHtmlTHBKColor.Text
 
         '更新処理実行
-        lTypeCCSt = ControlFormOptionOk(lTypeFOOin)
+        lTypeCommonStatus = ControlFormOptionOk(lTypeFormOptionOkIn)
         ' On failure the global values are left as they were and the dialog still closes.
-        If Not lTypeCCSt.status = 0 Then
+        If Not lTypeCommonStatus.status = 0 Then
             MsgBox("正常に更新できませんでした", MsgBoxStyle.Exclamation)
             gLinkFormOption.Status = False
             Me.Close()
