@@ -775,15 +775,13 @@ Public Class FormEntry
         '入力
         '出力
 
-        Dim pc As New System.Diagnostics.Process
-
         '選択されていない場合は処理しない
         If ListViewImage.SelectedItems.Count = 0 Then
             Exit Sub
         End If
 
         'ビューアで表示する
-        pc = gobjFncProcessStart(ListViewImage.SelectedItems.Item(0).Text)
+        gobjFncProcessStart(ListViewImage.SelectedItems.Item(0).Text)
 
     End Sub
 

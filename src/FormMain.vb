@@ -331,7 +331,6 @@ Public Class FormMain
         Dim typFormMainListViewMainClick As New ModuleControl.TypeC_FormMainListViewMainClick
         Dim imgPhoto As Image
         Dim imgPhotoThumbnail As Image
-        Dim objEx As System.Exception
 
         ' This event also fires when the selection is cleared, including between deselecting one
         ' row and selecting another. The panel then keeps its last content.
@@ -435,7 +434,6 @@ Public Class FormMain
 
                 Catch ex As System.Exception
                     Me.PictureBoxLogPhoto.Image = Nothing
-                    objEx = ex
                 End Try
 
                 mSubPanelLogData()
@@ -486,7 +484,7 @@ Public Class FormMain
         '/*********** 選択ファイルをバックアップファイルへコピーする ************/
         Try
             ' Overwrite is allowed because OverwritePrompt has already asked the user.
-            System.IO.File.Copy(CStr(gstrFncDataBasePath()), Me.SaveFileDialogBackup.FileName, True)
+            System.IO.File.Copy(gstrFncDataBasePath(), Me.SaveFileDialogBackup.FileName, True)
         Catch ex As System.Exception
             MsgBox("バックアップの書込みに失敗しました", MsgBoxStyle.Critical)
             ModuleControl.ControlSystemReStart()
@@ -863,8 +861,7 @@ Public Class FormMain
     '          :e as EventArgs：イベントオブジェクト
     '*******************************************************************************
     Private Sub ToolStripMenuItemOnlineHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemOnlineHelp.Click
-        Dim objProc As New Process
-        objProc = gobjFncProcessStart("http://www.divelog-help.example/divelog/basic.htm")
+        gobjFncProcessStart("http://www.divelog-help.example/divelog/basic.htm")
 
     End Sub
 End Class

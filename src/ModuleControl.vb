@@ -848,8 +848,6 @@ Module ModuleControl
                                     PhotoFileName = CStr(DivePhotoList.DivePhotoList.Item(j))
                                     PhotoFileName = PhotoFileName.Substring(PhotoFileName.LastIndexOfAny("\/".ToCharArray) + 1)
                                     PhotoFileName = PhotoFileName.Substring(0, PhotoFileName.LastIndexOf(".") + 1) & "jpg"
-                                    'データファイル名
-                                    PhotoFileName.Substring(PhotoFileName.LastIndexOf("\") + 1)
 
                                     ' Links point at image/<LogId>_<name>.jpg and thumbnails at
                                     ' image/min<LogId>_<name>.jpg; the extension is always jpg.
@@ -991,8 +989,6 @@ Module ModuleControl
                             PhotoFileName = CStr(DivePhotoList.DivePhotoList.Item(j))
                             PhotoFileName = PhotoFileName.Substring(PhotoFileName.LastIndexOfAny("\/".ToCharArray) + 1)
                             PhotoFileName = PhotoFileName.Substring(0, PhotoFileName.LastIndexOf(".") + 1) & "jpg"
-                            'データファイル名
-                            PhotoFileName.Substring(PhotoFileName.LastIndexOf("\") + 1)
 
                             ' These file names must match the links built in the first loop: the
                             ' copy goes to image\<LogId>_<name>.jpg and the thumbnail to
@@ -1820,7 +1816,7 @@ Module ModuleControl
             ' A negative span, where EndTime is before StartTime, is stored as 0 minutes and not
             ' as a negative duration.
             If DateDiff(DateInterval.Minute, argData.StartTime, argData.EndTime) < 0 Then
-                InsertDivelog.DiveTime = CInt("0")
+                InsertDivelog.DiveTime = 0
             Else
                 InsertDivelog.DiveTime = CInt(DateDiff(DateInterval.Minute, argData.StartTime, argData.EndTime))
             End If
@@ -1919,7 +1915,7 @@ Module ModuleControl
             UpdateDivelog.Comment = argData.Comment
             UpdateDivelog.DiveDate = argData.DiveDate
             If DateDiff(DateInterval.Minute, argData.StartTime, argData.EndTime) < 0 Then
-                UpdateDivelog.DiveTime = CInt("0")
+                UpdateDivelog.DiveTime = 0
             Else
                 UpdateDivelog.DiveTime = CInt(DateDiff(DateInterval.Minute, argData.StartTime, argData.EndTime))
             End If

@@ -67,7 +67,7 @@ Module ModuleModelCommon
         strDesc = ""
 
         '日付 時間
-        strDesc = CStr(Format(LogData.DiveDate, "yyyy/M/d")) & " "
+        strDesc = Format(LogData.DiveDate, "yyyy/M/d") & " "
         ' The time range and duration are added only when DiveTime is nonzero. The duration is
         ' recomputed in whole minutes from StartTime and EndTime, not taken from DiveTime; for
         ' example 10:05 to 10:50 gives 45.
@@ -140,13 +140,12 @@ Module ModuleModelCommon
 
         Dim typCommonStatus As New TypeM_CommonStatus    '処理結果
 
-        Dim ex2 As Exception
         Try
             'ファイルコピー
             File.Copy(FromFile, ToFile, True)
             typCommonStatus.status = 0
 
-        Catch ex2
+        Catch ex As Exception
 
             typCommonStatus.status = 9
         End Try
@@ -166,13 +165,12 @@ Module ModuleModelCommon
 
         Dim typCommonStatus As New TypeM_CommonStatus    '処理結果
 
-        Dim ex3 As Exception
         Try
             'ファイル保存
             ImageData.Save(FilePath, ImageFormat.Jpeg)
             typCommonStatus.status = 0
 
-        Catch ex3
+        Catch ex As Exception
             typCommonStatus.status = 9
         End Try
 
@@ -190,14 +188,12 @@ Module ModuleModelCommon
 
         Dim typCommonStatus As New TypeM_CommonStatus    '処理結果
 
-        Dim ex4 As Exception
-
         Try
             'ディレクトリ生成
             Directory.CreateDirectory(DirectoryPath)
             typCommonStatus.status = 0
 
-        Catch ex4
+        Catch ex As Exception
             typCommonStatus.status = 9
         End Try
 
@@ -217,7 +213,6 @@ Module ModuleModelCommon
         Dim typCommonStatus As New TypeM_CommonStatus    '処理結果
 
         Dim objFileStream As StreamWriter
-        Dim ex5 As Exception
         Try
             'ストリーム書き込み
             objFileStream = New StreamWriter(FilePathName, False, Encoding)
@@ -225,7 +220,7 @@ Module ModuleModelCommon
             objFileStream.Close()
             typCommonStatus.status = 0
 
-        Catch ex5
+        Catch ex As Exception
 
             typCommonStatus.status = 9
 
@@ -246,7 +241,6 @@ Module ModuleModelCommon
         Dim typStreamReader As New TypeM_CommonStreamReader     '処理結果
         Dim objFileStream As StreamReader
 
-        Dim ex6 As Exception
         Try
             'ファイル読み込み
             objFileStream = New StreamReader(Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location) & "\" & FileName, Encoding)
@@ -255,7 +249,7 @@ Module ModuleModelCommon
 
             typStreamReader.status = 0
 
-        Catch ex6
+        Catch ex As Exception
 
             typStreamReader.status = 9
         End Try
@@ -551,7 +545,7 @@ Module ModuleModelCommon
             adcmCommand.Dispose()
             Return True
 
-        Catch ex7 As Exception
+        Catch ex As Exception
             If Not IsNothing(adrReader) Then adrReader.Close()
             Return False
         End Try
