@@ -106,7 +106,7 @@ Public Class FormEntry
 
             ' On a failed reload, the combo and mobjWeatherList are left as they were, so they
             ' still match each other.
-            If Not typWeather.status = 0 Then
+            If Not typWeather.status = msysNOERROR Then
                 Exit Sub
             End If
 
@@ -159,7 +159,7 @@ Public Class FormEntry
         If gLinkFormMaster.Status = True Then
             typAirtype = ControlFormEntryAirtype()
 
-            If Not typAirtype.status = 0 Then
+            If Not typAirtype.status = msysNOERROR Then
                 Exit Sub
             End If
 
@@ -205,7 +205,7 @@ Public Class FormEntry
         If gLinkFormMaster.Status = True Then
             typSuit = ControlFormEntrySuit()
 
-            If Not typSuit.status = 0 Then
+            If Not typSuit.status = msysNOERROR Then
                 Exit Sub
             End If
 
@@ -258,7 +258,7 @@ Public Class FormEntry
 
             typEquipment = ControlFormEntryEquipment()
 
-            If Not typEquipment.status = 0 Then
+            If Not typEquipment.status = msysNOERROR Then
                 Exit Sub
             End If
 
@@ -290,7 +290,7 @@ Public Class FormEntry
         '入力
         '出力
 
-        typEntryLoad.status = 9
+        typEntryLoad.status = msysACCERROR
         mbooLoadDivePhotoFlag = False
         '項目を復元する
         ToolStripMenuItemViewLargeIcon.Checked = True
@@ -316,7 +316,7 @@ Public Class FormEntry
         '--------------------------------------------------
         'エラーが発生した場合
         '--------------------------------------------------
-        If Not typEntryLoad.status = 0 Then
+        If Not typEntryLoad.status = msysNOERROR Then
             ' Load stops here, so none of the member lists is set. Close inside Load ends the
             ' dialog once Load returns.
             MsgBox("ログデータが表示できません", MsgBoxStyle.Critical)
@@ -612,7 +612,7 @@ Public Class FormEntry
         '--------------------------------------------------
         '更新完了の場合
         '--------------------------------------------------
-        If typEntryOut.status = 0 Then
+        If typEntryOut.status = msysNOERROR Then
 
             '------------------------------
             '更新結果を出力

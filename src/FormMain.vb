@@ -79,12 +79,12 @@ Public Class FormMain
         'コントロール処理
         typFormMainLoad = ModuleControl.ControlFormMainLoad()
 
-        ' Status 0 continues and 9 ends the process at once through End, which skips FormClosed
-        ' and so also ControlSystemEnd. Any other status falls through and the form loads as if it
-        ' were 0.
+        ' msysNOERROR continues and msysACCERROR ends the process at once through End, which skips
+        ' FormClosed and so also ControlSystemEnd. Any other status falls through and the form loads
+        ' as if it were msysNOERROR.
         Select Case typFormMainLoad.status
-            Case 0
-            Case 9                         '異常終了
+            Case msysNOERROR
+            Case msysACCERROR              '異常終了
                 End
         End Select
 
@@ -219,7 +219,7 @@ Public Class FormMain
 
             ' A non-zero status leaves the current list untouched.
             Select Case typMainListRefresh.status
-                Case 0                                                                          '正常終了
+                Case msysNOERROR                                                                '正常終了
                     mSubMainListRefresh(typMainListRefresh.LogId, typMainListRefresh.DiveDateTime, typMainListRefresh.Location, _
                     typMainListRefresh.Entry)                                                       '正常終了
             End Select
@@ -270,7 +270,7 @@ Public Class FormMain
             typMainListRefresh = ModuleControl.ControlMainListRefresh()
 
             Select Case typMainListRefresh.status
-                Case 0                                                                          '正常終了
+                Case msysNOERROR                                                                '正常終了
                     mSubMainListRefresh(typMainListRefresh.LogId, typMainListRefresh.DiveDateTime, typMainListRefresh.Location, _
                     typMainListRefresh.Entry)                                                       '正常終了
             End Select
@@ -310,7 +310,7 @@ Public Class FormMain
             typMainListRefresh = ModuleControl.ControlMainListRefresh()
 
             Select Case typMainListRefresh.status
-                Case 0                                                                          '正常終了
+                Case msysNOERROR                                                                '正常終了
                     mSubMainListRefresh(typMainListRefresh.LogId, typMainListRefresh.DiveDateTime, typMainListRefresh.Location, _
                     typMainListRefresh.Entry)                                                       '正常終了
             End Select
@@ -503,8 +503,8 @@ Public Class FormMain
     '*******************************************************************************
     Private Sub ToolStripMenuItemRestore_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemRestore.Click
 
-        ' Chr(13) & Chr(10) is a line break. Only Cancel aborts; OK continues to the file choice.
-        If MsgBox("復元を行うと現在のデータは全て破棄され、復元後アプリケーションを終了します。" & Chr(13) & Chr(10) & _
+        ' Only Cancel aborts; OK continues to the file choice.
+        If MsgBox("復元を行うと現在のデータは全て破棄され、復元後アプリケーションを終了します。" & vbCrLf & _
         "復元開始してよろしいですか？", MsgBoxStyle.Exclamation Or MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then
             Exit Sub
         End If
@@ -520,7 +520,7 @@ Public Class FormMain
 
         If OpenFileDialogRestore.FileName <> "" And OpenFileDialogRestore.FileName <> "*.bak" Then
             If ModuleControl.ControlRestore(OpenFileDialogRestore.FileName) = True Then
-                MsgBox("バックアップを正常に復元しました。" & Chr(13) & Chr(10) & _
+                MsgBox("バックアップを正常に復元しました。" & vbCrLf & _
                 "アプリケーションを終了します。", MsgBoxStyle.Information)
                 ' End terminates without running FormClosed, so the cleanup done there is called
                 ' explicitly first.
@@ -569,7 +569,7 @@ Public Class FormMain
             typMainListRefresh = ModuleControl.ControlMainListRefresh()
 
             Select Case typMainListRefresh.status
-                Case 0                                                                          '正常終了
+                Case msysNOERROR                                                                '正常終了
                     mSubMainListRefresh(typMainListRefresh.LogId, typMainListRefresh.DiveDateTime, typMainListRefresh.Location, _
                     typMainListRefresh.Entry)                                                       '正常終了
             End Select
@@ -686,7 +686,7 @@ Public Class FormMain
         typFormMainDivelogDelete = ModuleControl.ControlFormMainDivelogDelete(objLogId)
 
         Select Case typFormMainDivelogDelete.status
-            Case 0                      '正常終了
+            Case msysNOERROR            '正常終了
             Case Else                   '異常終了
                 MsgBox("ログが正常に削除できませんでした", MsgBoxStyle.Critical)
                 Exit Sub
@@ -719,7 +719,7 @@ Public Class FormMain
 
         ' A non-zero status returns without any message.
         Select Case typFormMainDiveMap.status
-            Case 0                      '正常終了
+            Case msysNOERROR            '正常終了
             Case Else
                 Exit Sub
         End Select
@@ -842,7 +842,7 @@ Public Class FormMain
         typFormMainMapShow = ModuleControl.ControlFormMainMapShow(objLogList)
 
         Select Case typFormMainMapShow.status
-            Case 0                      '正常終了
+            Case msysNOERROR            '正常終了
                 gLinkFormBrowser.Text = "ダイビングマップ"
                 gLinkFormBrowser.Url = typFormMainMapShow.MapFilePath
                 ' The map window opens maximised and modeless, unlike the single-dive map.

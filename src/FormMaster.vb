@@ -36,7 +36,7 @@ Public Class FormMaster
 
         ' On a non-zero status the lists stay empty, so OK refuses to save until an entry is
         ' added.
-        If mTypeC_FormMasterLoad.status = 0 Then
+        If mTypeC_FormMasterLoad.status = msysNOERROR Then
 
             '-- Text設定
             Select Case gLinkFormMaster.Key
@@ -206,7 +206,7 @@ Public Class FormMaster
         mTypeC_FormMasterDeleteCheck = ControlFormMasterDeleteCheck(gLinkFormMaster.Key, MasterID(ListBoxMain.SelectedIndex), gLinkFormMaster.LogId)
         ' A non-zero status means the value is used and must stay; location names one place of
         ' use, and "..etc" is added when Count is more than 1.
-        If mTypeC_FormMasterDeleteCheck.status <> 0 Then
+        If mTypeC_FormMasterDeleteCheck.status <> msysNOERROR Then
 
             If mTypeC_FormMasterDeleteCheck.Count = 1 Then
                 MsgBox(mTypeC_FormMasterDeleteCheck.location & " で使用されている値の為、削除できません", MsgBoxStyle.Exclamation)

@@ -65,7 +65,7 @@ Public Class FormOption
         '更新処理実行
         lTypeCommonStatus = ControlFormOptionOk(lTypeFormOptionOkIn)
         ' On failure the global values are left as they were and the dialog still closes.
-        If Not lTypeCommonStatus.status = 0 Then
+        If Not lTypeCommonStatus.status = msysNOERROR Then
             MsgBox("正常に更新できませんでした", MsgBoxStyle.Exclamation)
             gLinkFormOption.Status = False
             Me.Close()

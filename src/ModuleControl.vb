@@ -240,7 +240,7 @@ Module ModuleControl
         outHtml = outHtml.Replace("%{TITLE}", DiveLog.Location)
         'ポップアップウィンドウの作成
         MapDescription = ModelCommonMapDescription(DiveLog)
-        If MapDescription.status = 0 Then
+        If MapDescription.status = msysNOERROR Then
             'ポップアップウィンドウ内容を設定
             outHtml = outHtml.Replace("%{DESCRIPTION}", MapDescription.Description)
         Else
@@ -355,7 +355,7 @@ Module ModuleControl
                         outMapShape = outMapShape.Replace("%{TITLE}", DiveLog.Location)
                         'ポップアップウィンドウの作成
                         MapDescription = ModelCommonMapDescription(DiveLog)
-                        If MapDescription.status = 0 Then
+                        If MapDescription.status = msysNOERROR Then
                             'ポップアップウィンドウ内容を設定
                             outMapShape = outMapShape.Replace("%{DESCRIPTION}", MapDescription.Description)
                         Else
@@ -449,7 +449,7 @@ Module ModuleControl
         Common_MainList = ModelCommonMainList()
         ' The refreshed list is read before the commit. If it fails, the list fields stay Nothing
         ' but the status is still msysNOERROR.
-        If Common_MainList.status = 0 Then
+        If Common_MainList.status = msysNOERROR Then
             'データを設定する
             ControlFormMainDivelogDelete.DiveDateTime = Common_MainList.DiveDateTime
             ControlFormMainDivelogDelete.Entry = Common_MainList.Entry
@@ -890,7 +890,7 @@ Module ModuleControl
                         outLogBookTableHtml = outLogBookTableHtml.Replace("%{TITLE}", DiveLog.Location)
                         'ポップアップウィンドウの作成
                         MapDescription = ModelCommonMapDescription(DiveLog)
-                        If MapDescription.status = 0 Then
+                        If MapDescription.status = msysNOERROR Then
                             'ポップアップウィンドウ内容を設定
                             outLogBookTableHtml = outLogBookTableHtml.Replace("%{DESCRIPTION}", MapDescription.Description)
                         Else

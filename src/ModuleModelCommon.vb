@@ -24,7 +24,7 @@ Module ModuleModelCommon
 
     Public Structure TypeM_CommonStreamReader
         ''' <summary>
-        ''' ReadData is set only when status is 0.
+        ''' ReadData is set only when status is msysNOERROR.
         ''' </summary>
         Dim status As Integer
         Dim ReadData As String
@@ -47,9 +47,9 @@ Module ModuleModelCommon
     '------------------------------------------------------------------------------------------------
     Public Function ModelCommonMapDescription(ByVal LogData As ModuleModelSelect.TypeM_SelectDivelog) As TypeM_CommonMapDescription
 
-        ' Builds the HTML caption for a dive's map marker, with lines separated by <BR>. Status 9
-        ' means neither map coordinate is set and Description is left Nothing. Status 0 means
-        ' Description holds the caption.
+        ' Builds the HTML caption for a dive's map marker, with lines separated by <BR>.
+        ' msysACCERROR means neither map coordinate is set and Description is left Nothing.
+        ' msysNOERROR means Description holds the caption.
         Dim strDesc As String
         Dim typSelectGeneral As ModuleModelSelect.TypeM_SelectGeneral
         Dim typMapDescription As New TypeM_CommonMapDescription
@@ -59,7 +59,7 @@ Module ModuleModelCommon
 
         '地図が設定されていない場合
         If LogData.Map1 = 0 And LogData.Map2 = 0 Then
-            typMapDescription.status = 9
+            typMapDescription.status = msysACCERROR
             Return typMapDescription
         End If
 
@@ -82,7 +82,7 @@ Module ModuleModelCommon
         '天気
         typSelectGeneral = ModuleModelSelect.ModelSelectGeneral("WEATHER", LogData.Weather)
         ' When the weather lookup fails, the weather line is left out silently.
-        If typSelectGeneral.status = 0 Then
+        If typSelectGeneral.status = msysNOERROR Then
             strDesc = strDesc & "天気:" & typSelectGeneral.item1 & "<BR>"
         End If
 
@@ -123,7 +123,7 @@ Module ModuleModelCommon
         strComment = strComment.Replace(ControlChars.CrLf, "<BR>")
         strDesc = strDesc & strComment
 
-        typMapDescription.status = 0
+        typMapDescription.status = msysNOERROR
         typMapDescription.Description = strDesc
         Return typMapDescription
 
@@ -143,11 +143,11 @@ Module ModuleModelCommon
         Try
             'ファイルコピー
             File.Copy(FromFile, ToFile, True)
-            typCommonStatus.status = 0
+            typCommonStatus.status = msysNOERROR
 
         Catch ex As Exception
 
-            typCommonStatus.status = 9
+            typCommonStatus.status = msysACCERROR
         End Try
 
         Return typCommonStatus
@@ -168,10 +168,10 @@ Module ModuleModelCommon
         Try
             'ファイル保存
             ImageData.Save(FilePath, ImageFormat.Jpeg)
-            typCommonStatus.status = 0
+            typCommonStatus.status = msysNOERROR
 
         Catch ex As Exception
-            typCommonStatus.status = 9
+            typCommonStatus.status = msysACCERROR
         End Try
 
         Return typCommonStatus
@@ -191,10 +191,10 @@ Module ModuleModelCommon
         Try
             'ディレクトリ生成
             Directory.CreateDirectory(DirectoryPath)
-            typCommonStatus.status = 0
+            typCommonStatus.status = msysNOERROR
 
         Catch ex As Exception
-            typCommonStatus.status = 9
+            typCommonStatus.status = msysACCERROR
         End Try
 
         Return typCommonStatus
@@ -218,11 +218,11 @@ Module ModuleModelCommon
             objFileStream = New StreamWriter(FilePathName, False, Encoding)
             objFileStream.Write(WriteData)
             objFileStream.Close()
-            typCommonStatus.status = 0
+            typCommonStatus.status = msysNOERROR
 
         Catch ex As Exception
 
-            typCommonStatus.status = 9
+            typCommonStatus.status = msysACCERROR
 
         End Try
 
@@ -247,11 +247,11 @@ Module ModuleModelCommon
             typStreamReader.ReadData = objFileStream.ReadToEnd
             objFileStream.Close()
 
-            typStreamReader.status = 0
+            typStreamReader.status = msysNOERROR
 
         Catch ex As Exception
 
-            typStreamReader.status = 9
+            typStreamReader.status = msysACCERROR
         End Try
 
         Return typStreamReader
@@ -279,7 +279,7 @@ Module ModuleModelCommon
 
         'データログリストの取得
         typSelectDivelogList = ModuleModelSelect.ModelSelectDivelogList()
-        If typSelectDivelogList.status = 0 Then
+        If typSelectDivelogList.status = msysNOERROR Then
             typCommonMainList.LogId = typSelectDivelogList.LogId
             typCommonMainList.Location = typSelectDivelogList.Location
             typCommonMainList.Entry = typSelectDivelogList.Entry

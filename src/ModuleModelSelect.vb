@@ -3,8 +3,8 @@ Option Explicit On
 
 ''' <summary>
 ''' Read queries against the shared gadoConnection. Each function returns a structure whose status
-''' is 0 on success and 9 when an exception was caught. Some functions also use 1 when nothing was
-''' found. Exceptions never leave these functions.
+''' is msysNOERROR on success and msysACCERROR when an exception was caught. Some functions also use
+''' msysNODATA when nothing was found. Exceptions never leave these functions.
 ''' </summary>
 Friend Module ModuleModelSelect
 
@@ -57,7 +57,7 @@ Friend Module ModuleModelSelect
                 udtReturn.DiveTotalTime = 0
             End If
 
-            udtReturn.status = 0
+            udtReturn.status = msysNOERROR
             adorcdSelect.Close()
             adocmdSelect.Dispose()
 
@@ -65,8 +65,8 @@ Friend Module ModuleModelSelect
 
         Catch oExcept As Exception
 
-            ' Errors are reported only through status 9.
-            udtReturn.status = 9
+            ' Errors are reported only through status msysACCERROR.
+            udtReturn.status = msysACCERROR
             ModelSelectDiveTotalTime = udtReturn
 
         End Try
@@ -95,7 +95,7 @@ Friend Module ModuleModelSelect
 
         ' Status starts at 9 so the catch block returns it as is.
         udtReturn = Nothing
-        udtReturn.status = 9
+        udtReturn.status = msysACCERROR
 
         Try
             If Master = "EQUIPMENT" Then
@@ -132,7 +132,7 @@ Friend Module ModuleModelSelect
             adocmdSelect.Dispose()
 
             ' Only the last group read is kept. When no dive refers to the entry, id and Count
-            ' stay 0, location stays Nothing, and status is still 0. Callers must test Count or id
+            ' stay 0, location stays Nothing, and status is still msysNOERROR. Callers must test Count or id
             ' rather than status.
             Do While adorcdSelect.Read
                 udtReturn.id = adorcdSelect("ID")
@@ -143,7 +143,7 @@ Friend Module ModuleModelSelect
             adorcdSelect.Close()
             adocmdSelect.Dispose()
 
-            udtReturn.status = 0
+            udtReturn.status = msysNOERROR
 
             ModelSelectDiveLogMasterCheck = udtReturn
 
@@ -198,7 +198,7 @@ Friend Module ModuleModelSelect
     End Structure
 
     ''' <summary>
-    ''' Loads one dive by ID. Status 1 means no row has that ID; 9 means an error.
+    ''' Loads one dive by ID. msysNODATA means no row has that ID; msysACCERROR means an error.
     ''' </summary>
     Function ModelSelectDivelog(ByVal Id As Integer) As TypeM_SelectDivelog
 
@@ -218,7 +218,7 @@ Friend Module ModuleModelSelect
             adocmdSelect.Dispose()
 
             ' Each column is assigned straight from the reader. A NULL in any of them fails the
-            ' conversion, and the result is status 9.
+            ' conversion, and the result is status msysACCERROR.
             Do While adorcdSelect.Read
                 udtReturn.AirType = adorcdSelect("AIRTYPE")
                 udtReturn.AveDepth = adorcdSelect("AVEDEPTH")
@@ -260,9 +260,9 @@ Friend Module ModuleModelSelect
             Loop
 
             If adorcdSelect.HasRows = False Then
-                udtReturn.status = 1
+                udtReturn.status = msysNODATA
             Else
-                udtReturn.status = 0
+                udtReturn.status = msysNOERROR
             End If
 
             adorcdSelect.Close()
@@ -273,7 +273,7 @@ Friend Module ModuleModelSelect
         Catch oExcept As Exception
 
             If Not IsNothing(adorcdSelect) Then adorcdSelect.Close()
-            udtReturn.status = 9
+            udtReturn.status = msysACCERROR
             ModelSelectDivelog = udtReturn
 
         End Try
@@ -288,7 +288,7 @@ Friend Module ModuleModelSelect
     End Structure
 
     ''' <summary>
-    ''' Returns the EQUIPMENTID values linked to dive LogId in TRNEQUIPMENT. Status 1 means there
+    ''' Returns the EQUIPMENTID values linked to dive LogId in TRNEQUIPMENT. msysNODATA means there
     ''' are none; the list is then empty rather than Nothing.
     ''' </summary>
     Function ModelSelectEquiomentSelectList(ByVal LogId As Integer) As TypeM_SelectEquiomentSelectList
@@ -318,16 +318,16 @@ Friend Module ModuleModelSelect
             adocmdSelect.Dispose()
 
             If udtReturn.EquiomentSelectList.Count = 0 Then
-                udtReturn.status = 1
+                udtReturn.status = msysNODATA
             Else
-                udtReturn.status = 0
+                udtReturn.status = msysNOERROR
             End If
 
             ModelSelectEquiomentSelectList = udtReturn
 
         Catch oExcept As Exception
 
-            udtReturn.status = 9
+            udtReturn.status = msysACCERROR
             ModelSelectEquiomentSelectList = udtReturn
 
         End Try
@@ -341,7 +341,7 @@ Friend Module ModuleModelSelect
     End Structure
 
     ''' <summary>
-    ''' Returns the IMAGEPATH values stored for dive LogId in TRNDIVEPHOTO. Status 1 means there are
+    ''' Returns the IMAGEPATH values stored for dive LogId in TRNDIVEPHOTO. msysNODATA means there are
     ''' none; the list is then empty rather than Nothing.
     ''' </summary>
     Function ModelSelectDivePhotoList(ByVal LogId As Integer) As TypeM_SelectDivePhotoList
@@ -371,16 +371,16 @@ Friend Module ModuleModelSelect
             adocmdSelect.Dispose()
 
             If udtReturn.DivePhotoList.Count = 0 Then
-                udtReturn.status = 1
+                udtReturn.status = msysNODATA
             Else
-                udtReturn.status = 0
+                udtReturn.status = msysNOERROR
             End If
 
             ModelSelectDivePhotoList = udtReturn
 
         Catch oExcept As Exception
 
-            udtReturn.status = 9
+            udtReturn.status = msysACCERROR
             ModelSelectDivePhotoList = udtReturn
 
         End Try
@@ -453,19 +453,19 @@ Friend Module ModuleModelSelect
             adorcdSelect.Close()
             adocmdSelect.Dispose()
 
-            ' Status 1 means the column holds no values yet; all lists are then empty rather than
+            ' msysNODATA means the column holds no values yet; all lists are then empty rather than
             ' Nothing.
             If udtReturn.AssistList.Count = 0 Then
-                udtReturn.status = 1
+                udtReturn.status = msysNODATA
             Else
-                udtReturn.status = 0
+                udtReturn.status = msysNOERROR
             End If
 
             ModelSelectDivelogInputAssistList = udtReturn
 
         Catch oExcept As Exception
 
-            udtReturn.status = 9
+            udtReturn.status = msysACCERROR
             ModelSelectDivelogInputAssistList = udtReturn
 
         End Try
@@ -518,16 +518,16 @@ Friend Module ModuleModelSelect
             adocmdSelect.Dispose()
 
             If udtReturn.id.Count = 0 Then
-                udtReturn.status = 1
+                udtReturn.status = msysNODATA
             Else
-                udtReturn.status = 0
+                udtReturn.status = msysNOERROR
             End If
 
             ModelSelectGeneralList = udtReturn
 
         Catch oExcept As Exception
 
-            udtReturn.status = 9
+            udtReturn.status = msysACCERROR
             ModelSelectGeneralList = udtReturn
 
         End Try
@@ -575,15 +575,15 @@ Friend Module ModuleModelSelect
             adorcdSelect.Close()
             adocmdSelect.Dispose()
 
-            ' Status is 0 whether or not a row matched. With no match, item1 to item3 stay Nothing
-            ' and sortno stays 0.
-            udtReturn.status = 0
+            ' Status is msysNOERROR whether or not a row matched. With no match, item1 to item3 stay
+            ' Nothing and sortno stays 0.
+            udtReturn.status = msysNOERROR
 
             ModelSelectGeneral = udtReturn
 
         Catch oExcept As Exception
 
-            udtReturn.status = 9
+            udtReturn.status = msysACCERROR
             ModelSelectGeneral = udtReturn
 
         End Try
@@ -630,13 +630,13 @@ Friend Module ModuleModelSelect
             adorcdSelect.Close()
             adocmdSelect.Dispose()
 
-            udtReturn.status = 0
+            udtReturn.status = msysNOERROR
 
             ModelSelectGeneralMaxId = udtReturn
 
         Catch oExcept As Exception
 
-            udtReturn.status = 9
+            udtReturn.status = msysACCERROR
             ModelSelectGeneralMaxId = udtReturn
 
         End Try
@@ -671,7 +671,7 @@ Friend Module ModuleModelSelect
 
             Do While adorcdSelect.Read
                 ' An empty TRNDIVELOG makes max(ID) DBNull, which is returned as id 0 with status
-                ' 0.
+                ' msysNOERROR.
                 If IsDBNull(adorcdSelect("MAXID")) = True Then
                     udtReturn.id = 0
                 Else
@@ -686,13 +686,13 @@ Friend Module ModuleModelSelect
                 udtReturn.id = 0
             End If
 
-            udtReturn.status = 0
+            udtReturn.status = msysNOERROR
 
             ModelSelectDivelogMaxId = udtReturn
 
         Catch oExcept As Exception
 
-            udtReturn.status = 9
+            udtReturn.status = msysACCERROR
             ModelSelectDivelogMaxId = udtReturn
 
         End Try
@@ -757,16 +757,16 @@ Friend Module ModuleModelSelect
             adocmdSelect.Dispose()
 
             If IsNothing(udtReturn.LogId) Then
-                udtReturn.status = 1
+                udtReturn.status = msysNODATA
             Else
-                udtReturn.status = 0
+                udtReturn.status = msysNOERROR
             End If
 
             ModelSelectDivelogList = udtReturn
 
         Catch oExcept As Exception
 
-            udtReturn.status = 9
+            udtReturn.status = msysACCERROR
             ModelSelectDivelogList = udtReturn
 
         End Try
