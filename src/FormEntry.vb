@@ -765,7 +765,7 @@ Public Class FormEntry
     End Sub
 
     ''' <summary>
-    ''' gobjFncProcessStart opens the full path with the program associated with the file type
+    ''' gSubProcessStart opens the full path with the program associated with the file type
     ''' (xdg-open on Unix). On Windows a missing file or a missing association throws.
     ''' </summary>
     Private Sub ListViewImage_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListViewImage.DoubleClick
@@ -781,7 +781,7 @@ Public Class FormEntry
         End If
 
         'ビューアで表示する
-        gobjFncProcessStart(ListViewImage.SelectedItems.Item(0).Text)
+        gSubProcessStart(ListViewImage.SelectedItems.Item(0).Text)
 
     End Sub
 

@@ -861,7 +861,7 @@ Public Class FormMain
     '          :e as EventArgs：イベントオブジェクト
     '*******************************************************************************
     Private Sub ToolStripMenuItemOnlineHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemOnlineHelp.Click
-        gobjFncProcessStart("http://www.divelog-help.example/divelog/basic.htm")
+        gSubProcessStart("http://www.divelog-help.example/divelog/basic.htm")
 
     End Sub
 End Class

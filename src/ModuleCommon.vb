@@ -272,13 +272,14 @@ Module ModuleCommon
     '------------------------------------------------------------------------------------------------
     '   機能：URL・ファイルを既定のプログラムで開く(Unix では xdg-open に渡す)
     '------------------------------------------------------------------------------------------------
-    Public Function gobjFncProcessStart(ByVal Target As String) As Process
+    Public Sub gSubProcessStart(ByVal Target As String)
         If Environment.OSVersion.Platform = PlatformID.Unix Then
             Dim objStartInfo As New ProcessStartInfo("xdg-open", """" & Target & """")
             objStartInfo.UseShellExecute = False
-            Return Process.Start(objStartInfo)
+            Process.Start(objStartInfo)
+        Else
+            Process.Start(Target)
         End If
-        Return Process.Start(Target)
-    End Function
+    End Sub
 
 End Module
